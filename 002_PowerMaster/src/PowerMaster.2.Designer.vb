@@ -106,7 +106,6 @@ Partial Class PowerMaster
         22, 167, 197, 116, 1, 176, 210, 99, 56, 137, 235, 90, 47, 158, 252, 77}
 
     Dim RXArray(2047) As Char
-    Dim COMPort As New System.IO.Ports.SerialPort()
     Dim log_file As String = "C:\pmlogfile.txt"
     Dim debug_test As Boolean = False
 

@@ -8,7 +8,7 @@ Imports System.Threading
 Partial Public Class PowerMaster
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents COMPort As SerialPort
+    Private WithEvents COMPort As New SerialPort()
     ''' <summary>
     ''' DataReceived is raised on a worker thread, so every control update from here goes through
     ''' BeginInvoke or Invoke.
