@@ -502,7 +502,9 @@ Partial Public Class PowerMaster
         Fwdpwrminlabel.Location = New System.Drawing.Point(187, 158)
         Fwdpwrminlabel.Visible = True
         CallBox.Location = New System.Drawing.Point(240, 490)
-        CallBox.Size = New System.Drawing.Size(350, 40)
+        ' 50 pixels high: a label too low for a line of its 30 point font shows no text at all
+        ' under Mono.
+        CallBox.Size = New System.Drawing.Size(350, 50)
         CallBox.TextAlign = ContentAlignment.MiddleCenter
         CallBox.Font = New System.Drawing.Font("Microsoft Sans Serif", 30, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         CallBox.Visible = True
