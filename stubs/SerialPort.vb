@@ -59,6 +59,8 @@ Public Class SerialPort
         SyncLock buffer
             buffer.Clear()
         End SyncLock
+        ' A handler still running from before the last Close must not hold back this open's events.
+        raising = 0
         fd = handle
         reader = New Thread(AddressOf ReadLoop)
         reader.IsBackground = True

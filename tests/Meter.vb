@@ -30,6 +30,20 @@ Public MustInherit Class MeterTest
         Assert.True(WaitUntil(Function() pm.CallBox.Text <> ""))
     End Sub
 
+    ''' <summary>Closes PowerMaster and starts it again with the saved settings, as a user
+    ''' restarts it, then connects again.</summary>
+    Protected Sub ReconnectAfterRestart()
+        pm.Close()
+        OpenPowerMaster()
+        ConnectToMeter()
+    End Sub
+
+    ''' <summary>Whether a reply that holds the text came from the meter (the form keeps them all
+    ''' in its hidden Received box).</summary>
+    Protected Function MeterReplied(ByVal text As String) As Boolean
+        Return WaitUntil(Function() pm.Received.Text.Contains(text))
+    End Function
+
     ''' <summary>Changes the watts that the stand-in measures.</summary>
     Protected Sub SetWatts(ByVal forward As String, ByVal reflected As String)
         meter.StandardInput.WriteLine(forward & " " & reflected)

@@ -86,8 +86,8 @@ Partial Public Class PowerMaster
         ' Trims reach the meter only when the coupler being edited is the chosen one. Otherwise
         ' they are only stored through WriteTrimToFile.
         If CouplerEntry.SelectedIndex = My.Settings.coupler_chosen Then
-            SendtoPM("T" & Couplers(CouplerSelection.SelectedIndex).Forwardtrim)
-            SendtoPM("t" & Couplers(CouplerSelection.SelectedIndex).Reflectedtrim)
+            SendtoPM("T" & Couplers(CouplerEntry.SelectedIndex).Forwardtrim)
+            SendtoPM("t" & Couplers(CouplerEntry.SelectedIndex).Reflectedtrim)
         End If
         CouplerTrimBox.Visible = False
 
