@@ -85,3 +85,18 @@ Public Class AlarmBoxTests
         Assert.True(WaitUntil(Function() pm.LPAlarm.Visible AndAlso Not pm.HPAlarm.Visible))
     End Sub
 End Class
+
+Public Class ErrorReplyTests
+    Inherits MeterTest
+
+    <Fact>
+    Public Sub AnErrorReplyNamesTheRefusedCommand()
+        OpenPowerMaster()
+        ConnectToMeter()
+        pm.Transmitted.Text = "x5"
+        Dim transmitter As Reflection.MethodInfo = GetType(PowerMaster.PowerMaster).GetMethod("Transmitter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim message As String = AnswerMessageBox(Sub() transmitter.Invoke(pm, New Object() {pm.SendButton, EventArgs.Empty}), 15)
+        Assert.Equal("The meter refused the command x5: !x5", message)
+        Assert.False(pm.SendButton.Visible Or pm.Transmitted.Visible)
+    End Sub
+End Class

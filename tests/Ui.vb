@@ -26,15 +26,16 @@ Public MustInherit Class FormTest
         Return AnswerMessageBox(Sub() pm.Show())
     End Function
 
-    ''' <summary>Runs the action, closes the first message box that it shows and returns its
-    ''' text, or Nothing when none came.</summary>
-    Protected Shared Function AnswerMessageBox(ByVal action As Action) As String
+    ''' <summary>Runs the action, closes the first message box that it shows, within the seconds
+    ''' given after it when the box comes later, and returns its text, or Nothing when none came.</summary>
+    Protected Shared Function AnswerMessageBox(ByVal action As Action, Optional ByVal seconds As Integer = 0) As String
         Dim text As String = Nothing
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each open As Form In Application.OpenForms
                                        Dim message As PropertyInfo = open.GetType().GetProperty("UIAMessage", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                       If message IsNot Nothing Then
+                                       ' Boxes that the port's reading thread shows are not this action's.
+                                       If message IsNot Nothing AndAlso Not open.InvokeRequired Then
                                            timer.Stop()
                                            text = CStr(message.GetValue(open))
                                            open.Close()
@@ -44,7 +45,7 @@ Public MustInherit Class FormTest
                                End Sub
         timer.Start()
         action()
-        Application.DoEvents()
+        WaitUntil(Function() text IsNot Nothing, seconds)
         timer.Dispose()
         Return text
     End Function

@@ -578,8 +578,8 @@ Partial Public Class PowerMaster
     End Sub
 
     Private Sub HandlePMErrorResponse(ByVal errorstr As String)
-
-
+        ' LastSentMessage holds the last command sent, the one that the error answers.
+        MsgBox("The meter refused the command " & LastSentMessage & ": " & errorstr, MsgBoxStyle.Exclamation)
     End Sub
 
     ''' <summary>
