@@ -30,6 +30,7 @@ Public Class SerialPort
     Private fd As Integer = -1
     Private reader As Thread
     Private raising As Integer
+    Private closing As Boolean
     Private ReadOnly buffer As New List(Of Byte)
 
     Public ReadOnly Property IsOpen As Boolean
@@ -59,7 +60,8 @@ Public Class SerialPort
         SyncLock buffer
             buffer.Clear()
         End SyncLock
-        ' A handler still running from before the last Close must not hold back this open's events.
+        ' The last Close kept raising set so that no event came between it and this open.
+        closing = False
         raising = 0
         fd = handle
         reader = New Thread(AddressOf ReadLoop)
@@ -67,8 +69,14 @@ Public Class SerialPort
         reader.Start(handle)
     End Sub
 
+    ' No DataReceived is raised once Close has begun; a handler already running finishes while the
+    ' port is still open, and only then the reader stops and the device closes.
     Public Sub Close()
         If Not IsOpen Then Exit Sub
+        closing = True
+        Do Until Interlocked.CompareExchange(raising, 1, 0) = 0
+            Thread.Sleep(10)
+        Loop
         Dim handle As Integer = fd
         fd = -1
         reader.Join()
@@ -112,9 +120,9 @@ Public Class SerialPort
     ' One handler runs at a time, as with the real port; bytes that came while it ran raise again.
     Private Sub RaiseDataReceived(ByVal state As Object)
         Do
-            RaiseEvent DataReceived(Me, Nothing)
+            If Not closing Then RaiseEvent DataReceived(Me, Nothing)
             Interlocked.Exchange(raising, 0)
-        Loop While IsOpen AndAlso BytesToRead > 0 AndAlso Interlocked.CompareExchange(raising, 1, 0) = 0
+        Loop While Not closing AndAlso BytesToRead > 0 AndAlso Interlocked.CompareExchange(raising, 1, 0) = 0
     End Sub
 
     Public Function ReadLine() As String

@@ -19,6 +19,20 @@ Public Class ConnectTests
     End Sub
 
     <Fact>
+    Public Sub ConnectingAgainWhileTheMeterStreamsShowsNoBoxAndTheReadingsComeBack()
+        Settings.displayrate = 1
+        OpenPowerMaster()
+        ConnectToMeter()
+        Dim portSelection As Reflection.MethodInfo = GetType(PowerMaster.PowerMaster).GetMethod("PortSelection", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For connects As Integer = 1 To 5
+            portSelection.Invoke(pm, New Object() {pm.Connect, EventArgs.Empty})
+            pm.forwardpwr.Text = ""
+            Assert.True(WaitUntil(Function() pm.Version.Text <> "" AndAlso pm.forwardpwr.Text = "100.0"))
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(open) open.GetType().GetProperty("UIAMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub APortThatCannotBeOpenedLeavesTheDisplayPink()
         OpenPowerMaster()
         pm.COMPortToolStripMenuItem.PerformClick()
