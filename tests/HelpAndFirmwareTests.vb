@@ -31,7 +31,7 @@ Public Class FirmwareUpdateTests
         Threading.Thread.Sleep(1000)
         Xdotool("key Return")
         For attempt As Integer = 1 To 10
-            Xdotool("mousemove 30 14 click 1 sleep 1 mousemove 80 40 click 1")
+            Xdotool("mousemove 30 14 click 1 sleep 1 mousemove 170 40 click 1")
             If program.WaitForExit(2000) Then Exit For
         Next
         If Not program.HasExited Then program.Kill()
