@@ -48,5 +48,9 @@ Public Class CouplerTrimTests
         OpenPowerMaster()
         pm.CouplerTrimBox.Visible = True
         Assert.Equal("A coupler must be selected", AnswerMessageBox(Sub() pm.CouplerTrimApply.PerformClick()))
+        pm.CouplerSelectionToolStripMenuItem.PerformClick()
+        pm.CouplerSelection.SelectedIndex = -1
+        Assert.Equal("A coupler must be selected", AnswerMessageBox(Sub() pm.CouplerSelectionApply.PerformClick()))
+        Assert.Equal(0, Settings.coupler_chosen)
     End Sub
 End Class

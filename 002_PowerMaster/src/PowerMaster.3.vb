@@ -323,7 +323,7 @@ Partial Public Class PowerMaster
                 ' rstring start with C for current callsign in eeprom
                 ' note that it may not be displayed
             Case "C"
-                callsign = sb.ToString(2, rstring.Length - 8)
+                callsign = sb.ToString(2, rstring.Length - 6)
                 MeterDisplayText.Text = callsign
                 CallBox.Text = callsign
 

@@ -222,7 +222,8 @@ Partial Public Class PowerMaster
     Private Sub CouplerSelectionApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CouplerSelectionApply.Click
 
 
-        ' With no coupler selected, SelectedIndex is -1, and the Couplers lookup below throws.
+        ' With no coupler selected, Couplers(-1) would throw, so stop here.
+        If CouplerSelection.SelectedIndex < 0 Then MsgBox("A coupler must be selected") : Exit Sub
         My.Settings.coupler_chosen = CouplerSelection.SelectedIndex
         My.Settings.Save()
 

@@ -106,7 +106,7 @@ Module WattMeter
                     If value = "?" Then Return "v" & VersionText
                 Case "C"c
                     If value <> "?" Then callsign = value
-                    Return "C" & callsign & "  "
+                    Return "C" & callsign
                 Case "h"c
                     If value <> "?" Then
                         If value.Length <> 2 OrElse Not InRange(value.Substring(0, 1), 7, highIndex) OrElse Not InRange(value.Substring(1), 1, highRelay) Then Exit Select
