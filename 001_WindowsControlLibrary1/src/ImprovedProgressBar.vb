@@ -176,24 +176,30 @@ Public Property Value() As Int64
         '*****************************************************
         'Creates 3 new pens.
         'Two for the borders and one to draw the percentage.
+        'Each read of a pen's Brush makes a new brush, so the
+        'two fill brushes are read once and disposed below.
         '*****************************************************
         Dim p As Pen = New Pen(mBGColor, 1)
         Dim pBor As Pen = New Pen(mBorderColor, 2)
         Dim pBar As Pen = New Pen(mBarColor, 1)
+        Dim pBrush As Brush = p.Brush
+        Dim pBarBrush As Brush = pBar.Brush
 
         '*****************************************************
         'Paints the background, draws the percentage and draws
         'the border.
         '*****************************************************
-        g.FillRectangle(p.Brush, 0, 0, Width, Height)
+        g.FillRectangle(pBrush, 0, 0, Width, Height)
         ' The bar width is the control width scaled by the fraction; a 200 pixel wide control at
         ' 0.25 fills 50 pixels.
-        g.FillRectangle(pBar.Brush, 0, 0, Width * mPercentage, Height)
+        g.FillRectangle(pBarBrush, 0, 0, Width * mPercentage, Height)
         g.DrawRectangle(pBor, 0, 0, Width, Height)
 
         '*****************************************************
-        'Disposes of the three pens.
+        'Disposes of the two brushes and the three pens.
         '*****************************************************
+        pBarBrush.Dispose()
+        pBrush.Dispose()
         pBar.Dispose()
         pBor.Dispose()
         p.Dispose()
