@@ -52,7 +52,7 @@ Partial Public Class PowerMaster
 
                 ' Whole lines keep being read while bytes remain, so one event can handle several
                 ' replies that arrive together.
-                If COMPort.BytesToRead = 0 AndAlso COMPort.BytesToRead = 0 Then
+                If COMPort.BytesToRead = 0 Then
                     Exit Do
                 End If
             Loop
@@ -117,13 +117,10 @@ Partial Public Class PowerMaster
     ''' </summary>
     Private Sub Transmitter(ByVal sender As Object, ByVal e As System.EventArgs) Handles SendButton.Click
         SpaceCount = 0
-        Dim ring As Boolean = False
-        Dim i As Integer = 0
-        Dim results As Boolean = False, maxx As Boolean = False
         ' The buffer holds text of at most 2043 characters, because the frame adds 5 bytes. Longer
         ' text runs past the end of the array.
         Dim byteArray(2047) As Byte
-        Dim chkcksm As Byte = 0, chkscrc As Byte
+        Dim chkscrc As Byte
         If COMPort.IsOpen Then
 
             Dim tocomp As String = Transmitted.Text
@@ -207,10 +204,8 @@ Partial Public Class PowerMaster
         If (COMPort.IsOpen = True) Then
             COMPort.RtsEnable = True
             COMPort.DtrEnable = False
-            Dim osd As String
-            osd = "v?"
             ' The meter is queried right after the port opens.
-            SendtoPM(osd)
+            SendtoPM("v?")
         End If
         ComPortDisp.Text = ComPortBox.Text & "::" & BaudRateBox.Text
 

@@ -271,11 +271,9 @@ Partial Public Class PowerMaster
     End Sub
 
     Private Sub FirmwareUpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FirmwareUpdateToolStripMenuItem.Click
-        Dim path As String
-        path = My.Application.Info.DirectoryPath
         ' Process.Start throws if the updater is missing from the application folder. The End that
         ' follows ends this program at once, without the usual form closing events.
-        System.Diagnostics.Process.Start(path & "\PMFirmUpdate.exe")
+        System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\PMFirmUpdate.exe")
         End
     End Sub
 

@@ -637,50 +637,39 @@ Partial Public Class PowerMaster
         'when we send something, zero out the received data count.
         'We look by count now, not time.
         Dim pwr_byte_buffer(2047) As Byte
-        Dim Bufferpos As Integer
-        Dim SendFlag As Boolean
         Dim crcresult As Byte
-        Dim NeedCauChallengeauth As Boolean
-        Dim sendstr As String
-        Dim DeviceOnline As Boolean
 
         SpaceCount = 0          ' zero out count so we can mark tx time
 
 
 
-        Bufferpos = 0
-        SendFlag = False
-        NeedCauChallengeauth = False
-        DeviceOnline = False
         crcresult = 0
         If COMPort.IsOpen Then              '  fix a hang if this is false
 
             Thread.Sleep(100)
 
             WriteLog(msg, 1)
-            sendstr = msg                   'save for window display when we get response
-
-            LastSentMessage = sendstr               'save each send for a possible use when we get an error response
+            LastSentMessage = msg               'save each send for a possible use when we get an error response
             pwr_byte_buffer(0) = 2      'start char 
             'form the string including esc, count, CCRC, CRC, and CR, as a byte array
             'that can be sent through the com port
 
-            System.Text.Encoding.ASCII.GetBytes(sendstr, 0, sendstr.Length, pwr_byte_buffer, 1)
+            System.Text.Encoding.ASCII.GetBytes(msg, 0, msg.Length, pwr_byte_buffer, 1)
             ' ETX must be in place before CRC is called, since CRC stops at the first 3; otherwise
             ' it would run on through the buffer's leftover zeros.
-            pwr_byte_buffer(sendstr.Length + 1) = 3           'etx char
+            pwr_byte_buffer(msg.Length + 1) = 3           'etx char
             crcresult = CRC(pwr_byte_buffer)
 
             ' The checksum goes out as two hex digits, high nibble first: &H3C is sent as "3C".
             ' The frame is msg length + 5 bytes, e.g. "b?" becomes 7 bytes, so msg may be at most
             ' 2043 characters.
-            pwr_byte_buffer(sendstr.Length + 2) = (ByteToAscii(crcresult >> 4))
-            pwr_byte_buffer(sendstr.Length + 3) = (ByteToAscii(crcresult And &HF))
-            pwr_byte_buffer(sendstr.Length + 4) = 13        'cr char
+            pwr_byte_buffer(msg.Length + 2) = (ByteToAscii(crcresult >> 4))
+            pwr_byte_buffer(msg.Length + 3) = (ByteToAscii(crcresult And &HF))
+            pwr_byte_buffer(msg.Length + 4) = 13        'cr char
 
             Try
                 ' A failed write is reported and the message is dropped, not retried.
-                COMPort.Write(pwr_byte_buffer, 0, sendstr.Length + 5)
+                COMPort.Write(pwr_byte_buffer, 0, msg.Length + 5)
             Catch ex As Exception
                 MsgBox(ex.Message + "  Check CTS signal or set Flow Control to None.")
             End Try
