@@ -15,7 +15,7 @@ Partial Public Class PowerMaster
     ''' </summary>
     Private Sub Receiver(ByVal sender As Object, ByVal e As SerialDataReceivedEventArgs) Handles COMPort.DataReceived
 
-        Dim osd As String
+        Dim reply As String
         Dim o_byte As Byte
         Dim bytemode As Integer = 0
         If bytemode = 0 Then
@@ -29,7 +29,7 @@ Partial Public Class PowerMaster
                     ' ReadLine blocks until the NewLine sequence arrives or the 5000 ms
                     ' ReadTimeout expires. A timeout throws, is shown to the user, and ends this
                     ' event.
-                    osd = COMPort.ReadLine()
+                    reply = COMPort.ReadLine()
                 Catch ex As Exception
                     MsgBox(ex.Message)
                     Exit Sub
@@ -38,13 +38,13 @@ Partial Public Class PowerMaster
                 Try
                     ' An empty line ends this event. Any bytes still buffered wait for the next
                     ' DataReceived.
-                    If (osd = "") Then
+                    If (reply = "") Then
                         Exit Sub
                     End If
 
                     ' BeginInvoke does not wait for the UI thread, so reading continues while the
                     ' earlier line is still being displayed.
-                    BeginInvoke(New StringSubPointer(AddressOf Display), osd)
+                    BeginInvoke(New StringSubPointer(AddressOf Display), reply)
 
                 Catch ex As Exception
                     Exit Sub

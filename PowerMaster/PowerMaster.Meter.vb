@@ -252,7 +252,7 @@ Partial Public Class PowerMaster
         Dim spacetokens() As String
         Dim swrval As Single
         Dim fwdpower As Single
-        Dim spk As Integer
+        Dim alarmreset As Integer
         Dim rpwr As Single
         Dim vvals() As String
         Dim lpvals() As String
@@ -262,7 +262,7 @@ Partial Public Class PowerMaster
         Dim vswrthreshold As Integer
         Dim vpvals() As String
         Dim db As Double
-        Dim pwr_strip() As Char
+        Dim separators() As Char
         Dim rcvstring As String
         Dim hardware_form As String
         Dim fw_version_date As String
@@ -295,7 +295,7 @@ Partial Public Class PowerMaster
         ' below count from rstring, with STX at 0.
         Select Case rstring(1)
             Case "a"
-                spk = Integer.Parse(sb.ToString(2, 1))
+                alarmreset = Integer.Parse(sb.ToString(2, 1))
 
                 Dim alarmresetindex As Integer
                 ' These loops run 0 to MAX inclusive, so each item array holds MAX+1 entries and
@@ -303,14 +303,14 @@ Partial Public Class PowerMaster
                 For alarmresetindex = 0 To MAXALARMRESETINTERVALS
                     AlarmResetItems(alarmresetindex).Checked = False
                 Next
-                AlarmResetItems(spk).Checked = True
+                AlarmResetItems(alarmreset).Checked = True
 
             Case "B"
                 ' Multi-field replies skip STX and the command letter and drop ETX, CRC and CR,
                 ' hence length minus 6.
                 rcvstring = sb.ToString(2, rstring.Length - 6)
-                pwr_strip = ",".ToCharArray
-                commatokens = rcvstring.Split(pwr_strip, MAXELEMENTS)
+                separators = ",".ToCharArray
+                commatokens = rcvstring.Split(separators, MAXELEMENTS)
 
             Case "b"
                 dhvals = Integer.Parse(sb.ToString(2, 1))
@@ -449,16 +449,16 @@ Partial Public Class PowerMaster
 
             Case "F"                                                '  = necessary form, fw ver and date if fw90 or greater
                 rcvstring = sb.ToString(2, rstring.Length - 6)
-                pwr_strip = " ".ToCharArray
-                spacetokens = rcvstring.Split(pwr_strip, MAXELEMENTS, StringSplitOptions.RemoveEmptyEntries)
+                separators = " ".ToCharArray
+                spacetokens = rcvstring.Split(separators, MAXELEMENTS, StringSplitOptions.RemoveEmptyEntries)
                 ' Needs at least two space-separated fields, or this throws.
                 hardware_form = spacetokens(0)
                 fw_version_date = spacetokens(1)
 
             Case "H"
                 rcvstring = sb.ToString(2, rstring.Length - 6)
-                pwr_strip = ",".ToCharArray
-                hpvals = rcvstring.Split(pwr_strip, MAXELEMENTS)
+                separators = ",".ToCharArray
+                hpvals = rcvstring.Split(separators, MAXELEMENTS)
 
             Case "h"
                 highpwr_vector_index = Integer.Parse(sb.ToString(2, 1))
@@ -488,8 +488,8 @@ Partial Public Class PowerMaster
 
             Case "L"
                 rcvstring = sb.ToString(2, rstring.Length - 6)
-                pwr_strip = ",".ToCharArray
-                lpvals = rcvstring.Split(pwr_strip, MAXELEMENTS)
+                separators = ",".ToCharArray
+                lpvals = rcvstring.Split(separators, MAXELEMENTS)
 
             Case "l"
                 lpk = Integer.Parse(sb.ToString(2, 1))
@@ -540,8 +540,8 @@ Partial Public Class PowerMaster
 
             Case "U"
                 rcvstring = sb.ToString(2, rstring.Length - 6)
-                pwr_strip = ",".ToCharArray
-                vpvals = rcvstring.Split(pwr_strip, MAXELEMENTS)
+                separators = ",".ToCharArray
+                vpvals = rcvstring.Split(separators, MAXELEMENTS)
 
             Case "V"
                 vswrthreshold = Integer.Parse(sb.ToString(2, 1))
@@ -554,8 +554,8 @@ Partial Public Class PowerMaster
 
             Case "v"
                 rcvstring = sb.ToString(2, rstring.Length - 6)
-                pwr_strip = ",".ToCharArray
-                commatokens = rcvstring.Split(pwr_strip, MAXELEMENTS)
+                separators = ",".ToCharArray
+                commatokens = rcvstring.Split(separators, MAXELEMENTS)
                 ' The firmware digit is at payload position 23, so the reply must be at least 24
                 ' characters and split into three or more fields.
                 fw_version = Integer.Parse(CStr(rcvstring(23)))
@@ -569,8 +569,8 @@ Partial Public Class PowerMaster
 
             Case "W"
                 rcvstring = sb.ToString(2, rstring.Length - 6)
-                pwr_strip = ",".ToCharArray
-                vvals = rcvstring.Split(pwr_strip, MAXELEMENTS)
+                separators = ",".ToCharArray
+                vvals = rcvstring.Split(separators, MAXELEMENTS)
 
             Case Else
         End Select
@@ -636,7 +636,7 @@ Partial Public Class PowerMaster
     Private Sub SendtoPM(ByVal msg As String)
         'when we send something, zero out the received data count.
         'We look by count now, not time.
-        Dim pwr_byte_buffer(2047) As Byte
+        Dim frame(2047) As Byte
         Dim crcresult As Byte
 
         SpaceCount = 0          ' zero out count so we can mark tx time
@@ -650,26 +650,26 @@ Partial Public Class PowerMaster
 
             WriteLog(msg, 1)
             LastSentMessage = msg               'save each send for a possible use when we get an error response
-            pwr_byte_buffer(0) = 2      'start char 
+            frame(0) = 2      'start char 
             'form the string including esc, count, CCRC, CRC, and CR, as a byte array
             'that can be sent through the com port
 
-            System.Text.Encoding.ASCII.GetBytes(msg, 0, msg.Length, pwr_byte_buffer, 1)
+            System.Text.Encoding.ASCII.GetBytes(msg, 0, msg.Length, frame, 1)
             ' ETX must be in place before CRC is called, since CRC stops at the first 3; otherwise
             ' it would run on through the buffer's leftover zeros.
-            pwr_byte_buffer(msg.Length + 1) = 3           'etx char
-            crcresult = CRC(pwr_byte_buffer)
+            frame(msg.Length + 1) = 3           'etx char
+            crcresult = CRC(frame)
 
             ' The checksum goes out as two hex digits, high nibble first: &H3C is sent as "3C".
             ' The frame is msg length + 5 bytes, e.g. "b?" becomes 7 bytes, so msg may be at most
             ' 2043 characters.
-            pwr_byte_buffer(msg.Length + 2) = (ByteToAscii(crcresult >> 4))
-            pwr_byte_buffer(msg.Length + 3) = (ByteToAscii(crcresult And &HF))
-            pwr_byte_buffer(msg.Length + 4) = 13        'cr char
+            frame(msg.Length + 2) = (ByteToAscii(crcresult >> 4))
+            frame(msg.Length + 3) = (ByteToAscii(crcresult And &HF))
+            frame(msg.Length + 4) = 13        'cr char
 
             Try
                 ' A failed write is reported and the message is dropped, not retried.
-                COMPort.Write(pwr_byte_buffer, 0, msg.Length + 5)
+                COMPort.Write(frame, 0, msg.Length + 5)
             Catch ex As Exception
                 MsgBox(ex.Message + "  Check CTS signal or set Flow Control to None.")
             End Try
